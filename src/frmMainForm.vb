@@ -86,7 +86,7 @@ Public Class frmMainForm
 
         'Clear previous output
         Try
-            WebBrowserOutput.DocumentStream = System.Reflection.Assembly.GetAssembly(Me.GetType).GetManifestResourceStream("LandXMLConvert.HTMLPageClear.htm")
+            WebBrowserOutput.DocumentStream = System.Reflection.Assembly.GetAssembly(Me.GetType).GetManifestResourceStream("FeatureCodesConvert.HTMLPageClear.htm")
         Catch ex As Exception
 
         End Try
