@@ -23,6 +23,39 @@ Module modMain
     Public Declare Function AttachConsole Lib "kernel32.dll" (ByVal dwProcessId As Integer) As Boolean
     Public Declare Function FreeConsole Lib "kernel32.dll" () As Boolean
 
+    ''' <summary>
+    ''' No argument opens the window; "/map" writes the mapping file; "InputName.tbl
+    ''' [OutputName.ini]" converts; anything else shows the usage.
+    ''' </summary>
+    Public Sub Main(ByVal args As String())
+        If args.Length = 0 Then
+            frmMain = New frmMainForm
+            Application.Run(frmMain)
+            Return
+        End If
+
+        ' Without kernel32 (Mono) the call throws and the console the program has is used.
+        Try
+            AttachedToConsole = AttachConsole(-1)
+        Catch
+            AttachedToConsole = False
+        End Try
+
+        If args.Length = 1 AndAlso args(0).ToLower() = "/map" Then
+            Map()
+        ElseIf args.Length <= 2 AndAlso Path.GetExtension(args(0)).ToLower() = ".tbl" Then
+            Dim fi As New FileInfo(args(0))
+            Dim OutFileName As String = Path.Combine(fi.DirectoryName, Path.GetFileNameWithoutExtension(fi.Name)) + ".ini"
+            If args.Length = 2 Then OutFileName = args(1)
+            LoadMapping()
+            DoConvert(fi, New FileInfo(OutFileName))
+        Else
+            DisplayHelp()
+        End If
+
+        If AttachedToConsole Then FreeConsole()
+    End Sub
+
 
     Public Sub DisplayHelp()
         Console.WriteLine("")
