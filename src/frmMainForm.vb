@@ -109,8 +109,7 @@ Public Class frmMainForm
                 Return
             End If
 
-            Dim OutFI As New IO.FileInfo(IO.Path.Combine(IO.Path.GetDirectoryName(TmpFI.FullName), _
-                    IO.Path.GetFileNameWithoutExtension(TmpFI.Name)) + ".ini")
+            Dim OutFI As New IO.FileInfo(TextBoxOutINI.Text)
 
             ' The cursor is reset after the Try block, and the Catch swallows errors, so a failed
             ' conversion still restores it.
