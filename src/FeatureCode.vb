@@ -7,7 +7,7 @@ Public Class FeatureCode
     Public Code As String
     Public Name As String
     Public FeatureCodeClass As String
-    Public UseCurrentSettings As Boolean = False
+    Public UseCurrentSettings As Boolean
     Public ChainColor As String
     Public ChainLineWeight As Integer
     Public ChainLineStyle As Integer
