@@ -95,7 +95,7 @@ Module modMain
         ' The relative name resolves against the current directory, while LoadMapping looks in the
         ' executable's directory. Returns Nothing on success, otherwise the caught exception.
         Dim result = WriteMapping("FeatureCodesConvertMapping.xml")
-        If result = Nothing Then
+        If result Is Nothing Then
             If WinForms Then
                 wlog.WriteLine("Finished writing FeatureCodesConvertMapping.xml mapping file.", Nothing)
             Else
@@ -187,7 +187,7 @@ Module modMain
                         a = Trim(s.ReadLine())
                         ' Only lines starting with "#" begin a record. The fourth record line and
                         ' any other text are read and skipped here.
-                        If New String(a.ToCharArray(0, 1)) = "#" Then
+                        If a.StartsWith("#") Then
                             '#
                             i += 1
                             fc = New FeatureCode

@@ -58,7 +58,8 @@ Public Class FeatureCodesConvertTests
 
     <Fact>
     Public Sub ConvertWritesTheIniBesideTheInputWithMappedValues()
-        File.WriteAllText(Tbl, Table)
+        ' A blank line is skipped like any other line outside a record.
+        File.WriteAllText(Tbl, vbLf & Table)
         Assert.Contains("Finished mapping and converting 2 feature codes.", Run(Tbl))
         Dim nl = Environment.NewLine
         Assert.Equal("[EP C]" & nl & "LongDescription=Edge of pavement" & nl & "UseCurrentSettings=NO" & nl & "FeatureCodeClass=EOP" & nl &
@@ -82,6 +83,9 @@ Public Class FeatureCodesConvertTests
         Environment.CurrentDirectory = Dir
         Try
             Run("/MAP")
+            ' A folder in the file's place makes the write fail, and that is reported.
+            Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Dir, "blocked", "FeatureCodesConvertMapping.xml")).Parent.FullName
+            Assert.Contains("Error writing FeatureCodesConvertMapping.xml mapping file.", Run("/map"))
         Finally
             Environment.CurrentDirectory = saved
         End Try
