@@ -111,7 +111,7 @@ Public Class frmMainForm
 
             Dim OutFI As New IO.FileInfo(TextBoxOutINI.Text)
 
-            ' The cursor is reset after the Try block, and the Catch swallows errors, so a failed
+            ' The cursor is reset after the Try block, and the Catch reports errors, so a failed
             ' conversion still restores it.
             Me.Cursor = Cursors.WaitCursor
 
@@ -134,7 +134,8 @@ Public Class frmMainForm
             End If
 
         Catch ex As Exception
-
+            wlog.WriteLine("Processing feature codes.", ex)
+            ToolStripStatusLabel1.Text = "Error processing feature codes. Reason: " + ex.Message
         End Try
         Me.Cursor = Cursors.Default
         Return
