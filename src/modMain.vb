@@ -270,19 +270,19 @@ Module modMain
                             ' written as a chain.
                             If fc.Code.ToLower() = "p" Then
                                 'it is a point
-                                sw.WriteLine(("PointSymbology=" + fc.PointSymbology.ToString()))
+                                sw.WriteLine("PointSymbology=" + fc.PointSymbology.ToString())
                                 sw.WriteLine("PointColor=" + fc.PointColor)
                                 ' Format follows the current culture, so 1.5 becomes "1.500", or
                                 ' "1,500" where the comma is the decimal separator.
-                                sw.WriteLine(("PointSymbolSize=" + Format(fc.PointSymbolSize, "0.000")))
-                                sw.WriteLine(("Font=" + fc.Font.ToString()))
+                                sw.WriteLine("PointSymbolSize=" + Format(fc.PointSymbolSize, "0.000"))
+                                sw.WriteLine("Font=" + fc.Font.ToString())
                                 sw.WriteLine("FontColor=" + fc.FontColor)
-                                sw.WriteLine(("FontPointSize=" + fc.FontPointSize.ToString))
+                                sw.WriteLine("FontPointSize=" + fc.FontPointSize.ToString)
                             Else
                                 'it is a chain
                                 sw.WriteLine("ChainColor=" + fc.ChainColor)
-                                sw.WriteLine(("ChainLineWeight=" + fc.ChainLineWeight.ToString))
-                                sw.WriteLine(("ChainLineStyle=" + fc.ChainLineStyle.ToString))
+                                sw.WriteLine("ChainLineWeight=" + fc.ChainLineWeight.ToString)
+                                sw.WriteLine("ChainLineStyle=" + fc.ChainLineStyle.ToString)
                             End If
                             sw.WriteLine(";")
                         End If
