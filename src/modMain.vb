@@ -365,8 +365,7 @@ Module modMain
         Try
             Dim xs As New XmlSerializer(GetType(FeatureMapping))
             Try
-                Dim fm As FeatureMapping = xs.Deserialize(sr)
-                Return fm
+                Return xs.Deserialize(sr)
             Catch e As Exception
                 Throw e
             Finally
