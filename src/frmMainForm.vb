@@ -20,12 +20,12 @@ Public Class frmMainForm
         ButtonOutputFile.Enabled = False
         ButtonProcess.Enabled = False
         ButtonSetOutput.Enabled = False
-        LoadMapping(True)
+        LoadMapping(WINFORM)
         Dim tempfile As String
         ' GetTempFileName returns a rooted path, so Combine yields that path unchanged. Adding
         ' ".txt" gives a new file that the browser shows as plain text.
         tempfile = IO.Path.Combine(IO.Path.GetTempPath, IO.Path.GetTempFileName) + ".txt"
-        WriteMapping(tempfile, True)
+        WriteMapping(tempfile, WINFORM)
         WebBrowserMapping.Navigate("file:///" & tempfile)
         wlog.Display(WebBrowserLog)
         Return
@@ -115,7 +115,7 @@ Public Class frmMainForm
             ' conversion still restores it.
             Me.Cursor = Cursors.WaitCursor
 
-            DoConvert(TmpFI, OutFI, True)
+            DoConvert(TmpFI, OutFI, WINFORM)
             Dim tempfile As String
 
             'display the log
@@ -206,7 +206,7 @@ Public Class frmMainForm
 
             .InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
             If .ShowDialog = Windows.Forms.DialogResult.OK Then
-                WriteMapping(.FileName, True)
+                WriteMapping(.FileName, WINFORM)
             End If
         End With
     End Sub
